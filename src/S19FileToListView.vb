@@ -141,6 +141,7 @@ Module S19FileToListView
             br.Close()
             fs.Close()
             fs.Dispose()
+            list.Items.Clear()
             MyMsgBox.MsgBoxInformation("Bin文件地址超限，", "请选择正确的Bin文件！")
             Return False
         End If
@@ -166,7 +167,7 @@ Module S19FileToListView
         End If
 
         ' Both loaders write into these fresh rows. The extension is matched in lower case, and
-        ' any other extension returns False.
+        ' any other extension empties the list and returns False.
         ListViewReset(list, "未下载")
         Dim fileEtxendName As String
         fileEtxendName = IO.Path.GetExtension(filePath)
@@ -177,6 +178,8 @@ Module S19FileToListView
             Return BinFile2ListView(list, filePath)
         End If
 
+        list.Items.Clear()
+        MyMsgBox.MsgBoxInformation("文件格式错误,", "请选择.s19或.bin文件！")
         Return False
     End Function
 

@@ -1,0 +1,16 @@
+#!/bin/bash
+# Starts the program against the programmer-board stand-in (stubs/) on a virtual serial pair.
+# Build first (see README). Type the printed port path into the main window and open it.
+set -e
+cd "$(dirname "$0")"
+RUN=$(mktemp -d)
+# Mono sets DTR through an ioctl that a pty refuses; this copy of Mono's config makes that call a no-op.
+sed 's|\(<dllmap dll="MonoPosixHelper"[^>]*[^/]\)\s*/>|\1><dllentry dll="libc.so.6" name="set_signal" target="abs"/></dllmap>|' /etc/mono/config > "$RUN/config"
+export MONO_CONFIG="$RUN/config" MONO_IOMAP=all
+socat pty,raw,echo=0,link="$RUN/board" pty,raw,echo=0,link="$RUN/port" &
+trap 'kill $(jobs -p) 2>/dev/null' EXIT
+sleep 1
+mono stubs/bin/Debug/net48/SP37Board.exe "$RUN/board" &
+echo "Serial port to type into the main window: $RUN/port"
+APP="mono src/bin/Debug/net48/FXTH87ProgramV212.exe"
+if [ -n "$DISPLAY" ]; then $APP; else xvfb-run -a -s "-screen 0 1280x1024x24" $APP; fi
