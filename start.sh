@@ -4,9 +4,7 @@
 set -e
 cd "$(dirname "$0")"
 RUN=$(mktemp -d)
-# Mono sets DTR through an ioctl that a pty refuses; this copy of Mono's config makes that call a no-op.
-sed 's|\(<dllmap dll="MonoPosixHelper"[^>]*[^/]\)\s*/>|\1><dllentry dll="libc.so.6" name="set_signal" target="abs"/></dllmap>|' /etc/mono/config > "$RUN/config"
-export MONO_CONFIG="$RUN/config" MONO_IOMAP=all
+. ./serial-config.sh
 socat pty,raw,echo=0,link="$RUN/board" pty,raw,echo=0,link="$RUN/port" &
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
 sleep 1

@@ -87,9 +87,10 @@ Public Class BoardLine
     Public Sub New(Optional ByVal board As SP37Board = Nothing, Optional ByVal answer As Boolean = True)
         Me.Board = If(board, New SP37Board())
         Me.Board.Log = IO.TextWriter.Null
-        Dim dir As String = TempFile("line")
+        Dim dir As String = TempFile(IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(dir)
-        Socat = Process.Start("socat", String.Format("pty,raw,echo=0,link={0}/board pty,raw,echo=0,link={0}/port", dir))
+        Dim args As String = String.Format("pty,raw,echo=0,link={0}/board pty,raw,echo=0,link={0}/port", dir)
+        Socat = Process.Start(New ProcessStartInfo("socat", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         While Not (IO.File.Exists(dir & "/board") And IO.File.Exists(dir & "/port"))
             Threading.Thread.Sleep(50)
         End While
@@ -116,3 +117,11 @@ Public Class BoardLine
         Socat.WaitForExit()
     End Sub
 End Class
+
+Public Module Pictures
+    ''' <summary>An option picture shows on as a green fill and off as a grey one.</summary>
+    Public Function IsOn(ByVal box As PictureBox) As Boolean
+        Dim c As Color = CType(box.Image, Bitmap).GetPixel(0, 0)
+        Return c.G > c.R
+    End Function
+End Module
