@@ -43,6 +43,6 @@ Module TirePosition
     ''' Tyre position as the hex text of the config's tyre byte.
     ''' </summary>
     Public Function GetTirePosStr(ByVal pos As TirePosVal_E) As String
-        Return Format(pos, "X2")
+        Return CByte(pos).ToString("X2")
     End Function
 End Module

@@ -106,7 +106,7 @@ Public Class SP37Board
                 OfflineRows.Add(payload.Take(34).ToArray())
             Case SP37CmdMode.DownloadOffline_WriteLimitTimes
                 LimitOn = payload(2) = YesOrNo.Yes
-                LimitCount = (payload(3) << 16) Or (payload(4) << 8) Or payload(5)
+                LimitCount = (CInt(payload(3)) << 16) Or (CInt(payload(4)) << 8) Or payload(5)
             Case SP37CmdMode.DownloadOffline_ReadLimitTimes
                 data.Add(IIf(LimitOn, YesOrNo.Yes, YesOrNo.No))
                 data.Add((LimitCount >> 16) And &HFF)
