@@ -1,8 +1,11 @@
 #!/bin/bash
 # Starts the program against the programmer-board stand-in (stubs/) on a virtual serial pair.
-# Build first (see README). Type the printed port path into the main window and open it.
+# Run test.sh once first (it installs Mono, Xvfb and socat). Type the printed port path into the
+# main window and open it.
 set -e
 cd "$(dirname "$0")"
+dotnet build src/FXTH87ProgramV212.vbproj -nologo -v q > /dev/null
+dotnet build stubs/SP37Board.vbproj -nologo -v q > /dev/null
 RUN=$(mktemp -d)
 . ./serial-config.sh
 socat pty,raw,echo=0,link="$RUN/board" pty,raw,echo=0,link="$RUN/port" &

@@ -10,5 +10,6 @@ if ! dpkg -s $PKGS > /dev/null 2>&1; then
 fi
 dotnet build tests/Tests.vbproj -nologo -v q
 . ./serial-config.sh
+PACKAGES=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 cd tests/bin/Debug/net48
-xvfb-run -a -s "-screen 0 1280x1024x24" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe Tests.dll "$@"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$PACKAGES/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll "$@"
