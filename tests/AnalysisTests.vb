@@ -12,7 +12,6 @@ Public Class AnalysisTests
 
     Private Const Bytes0To15 As String = "000102030405060708090A0B0C0D0E0F"
     Private Const Bytes16To31 As String = "101112131415161718191A1B1C1D1E1F"
-    Private Shared ReadOnly GoodS19 As String = Rec(0, "0000", "484452") & Rec(1, "C000", Bytes0To15) & Rec(1, "C01C", Bytes16To31) & Rec(9, "0000", "")
 
     Private Shared Function Analyse(ByVal path As String, ByRef messages As List(Of String)) As String()
         Using f As New DownloadForm, d As New Dialogs()
@@ -72,14 +71,13 @@ Public Class AnalysisTests
     <Theory>
     <InlineData("missing.s19", Nothing, "文件不存在")>
     <InlineData("noend.s19", "S113C000000102030405060708090A0B0C0D0E0FB4", "文件未检测到结束标记")>
-    <InlineData("checksum.s19", "S113C000000102030405060708090A0B0C0D0E0FB5", "解析存在错误")>
-    <InlineData("low.s19", "S113BFF0000102030405060708090A0B0C0D0E0FC5", "文件地址超限")>
+    <InlineData("checksum.s19", "S113C000000102030405060708090A0B0C0D0E0FB5|S9030000FC", "解析存在错误")>
+    <InlineData("low.s19", "S113BFF0000102030405060708090A0B0C0D0E0FC5|S9030000FC", "文件地址超限")>
     <InlineData("other.hex", ":00000001FF", "文件格式错误")>
     Public Sub BadFileGivesItsMessageAndLeavesTheListEmpty(ByVal name As String, ByVal text As String, ByVal message As String)
         Dim path As String = TempFile(name)
         IO.File.Delete(path)
-        If text IsNot Nothing Then IO.File.WriteAllText(path, text & vbCrLf & "S9030000FC" & vbCrLf)
-        If name = "noend.s19" Then IO.File.WriteAllText(path, text & vbCrLf)
+        If text IsNot Nothing Then IO.File.WriteAllText(path, text.Replace("|", vbCrLf) & vbCrLf)
         Dim messages As List(Of String) = Nothing
         Assert.Empty(Analyse(path, messages))
         Assert.Contains(message, Assert.Single(messages))

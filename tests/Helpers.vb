@@ -50,6 +50,13 @@ Public Class Dialogs
 End Class
 
 Public Module Ui
+    ''' <summary>A good burn file: 16 bytes at C000 and 16 at C01C, which run into the next row.</summary>
+    Public ReadOnly GoodS19 As String =
+        "S00600004844521B" & vbCrLf &
+        "S113C000000102030405060708090A0B0C0D0E0FB4" & vbCrLf &
+        "S113C01C101112131415161718191A1B1C1D1E1F98" & vbCrLf &
+        "S9030000FC" & vbCrLf
+
     ''' <summary>Raises a control's event the way a user's action does, e.g. "OnMouseDown" or "OnLeave".</summary>
     Public Sub Fire(ByVal target As Control, ByVal method As String, Optional ByVal args As EventArgs = Nothing)
         If args Is Nothing Then
