@@ -63,20 +63,23 @@ Public Class SP37Communicate
     End Function
 
     Private Function SP37WriteLine(ByVal mode As SP37CmdMode, ByVal addr As UInt32, ByVal data() As Byte, ByVal log As TextBox) As Boolean
-        Dim frame(64) As Byte
-        Dim count As UShort = GetSP37LineData(mode, New Byte() {(addr >> 8) And &HFF, addr And &HFF}, data, frame)
-        Dim reply As String = SP37Exchange(frame, count, log)
+        Dim reply As String = SP37ExchangeLine(mode, addr, data, log)
         Return reply IsNot Nothing AndAlso SP37ReceiveCmd(reply, mode)
+    End Function
+
+    ''' <summary>
+    ''' Sends a line frame (address high, address low, 32 data bytes); the reply as SP37Exchange gives it.
+    ''' </summary>
+    Private Function SP37ExchangeLine(ByVal mode As SP37CmdMode, ByVal addr As UInt32, ByVal data() As Byte, ByVal log As TextBox) As String
+        Dim frame(64) As Byte
+        Return SP37Exchange(frame, GetSP37LineData(mode, New Byte() {(addr >> 8) And &HFF, addr And &HFF}, data, frame), log)
     End Function
 
     ''' <summary>
     ''' Reads the 32-byte line at the address given as hex text into data.
     ''' </summary>
     Public Function SP37ReadLineDataFromSlave(ByVal mode As SP37CmdMode, ByVal addrStr As String, ByRef data() As Byte, ByRef count As UInt16, ByVal log As TextBox) As Boolean
-        Dim frame(64) As Byte
-        Dim addr As UInt32 = DataConver.str2hexNoCal(addrStr)
-        Dim n As UShort = GetSP37LineData(mode, New Byte() {(addr >> 8) And &HFF, addr And &HFF}, New Byte(31) {}, frame)
-        Dim reply As String = SP37Exchange(frame, n, log)
+        Dim reply As String = SP37ExchangeLine(mode, DataConver.str2hexNoCal(addrStr), New Byte(31) {}, log)
         Dim status As Boolean = reply IsNot Nothing AndAlso SP37ReceiveData(reply, mode, data, count)
         If Not status Then MyTextBox.TextBoxAddLine(log, addrStr & " " & SP37ReturnStatusStr(mode, status))
         Return status
