@@ -41,11 +41,13 @@ Module SP37Protocol
         Dim totalCount As UShort = 0
         Dim asciilist(64) As Byte
 
-        ' Line-data modes carry 34 payload bytes (2 address + 32 data); every other mode carries
-        ' one byte.
+        ' Line-data modes, the ones sent through GetSP37LineData, carry 34 payload bytes (2 address
+        ' + 32 data); every other mode carries one byte.
         If (mode = SP37CmdMode.Download_Line_Data) _
-            Or SP37CmdMode.DownloadLargeQuantityHex _
+            Or (mode = SP37CmdMode.DownloadLargeQuantityHex) _
             Or (mode = SP37CmdMode.DownloadOffline_Config) _
+            Or (mode = SP37CmdMode.DownloadOffline_Data) _
+            Or (mode = SP37CmdMode.DownloadOffline_WriteLimitTimes) _
             Or (mode = SP37CmdMode.GetBinLineData) Then
             LineDataCount = 34
         Else
