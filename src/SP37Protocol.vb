@@ -3,7 +3,7 @@ Module SP37Protocol
     ''' Code area 0xC000..0xDFFF is 0x2000 bytes, 256 lines of 32 bytes.
     ''' </summary>
     Public Const S08CODEADDRMIN As UInteger = &HC000
-    Public Const S08CODSIZE As UInteger = &H2000
+    Public Const S08CODESIZE As UInteger = &H2000
     Public Const S08CODEADDRMAX As UInteger = &HDFFF
 
     Public Const S08READADDRMIN As UInteger = &H0
@@ -12,9 +12,7 @@ Module SP37Protocol
 
     Public Function GetSP37CmdData(ByVal cmd As SP37CmdMode, ByRef result() As Byte) As UShort
         Dim data(64) As Byte
-        Dim count As UShort
-        count = SP37DataCombine(cmd, data, result)
-        Return count
+        Return SP37DataCombine(cmd, data, result)
     End Function
 
     Public Function GetSP37LineData(ByVal cmd As SP37CmdMode,
@@ -24,22 +22,20 @@ Module SP37Protocol
         ' 2 address bytes then 32 data bytes fill indexes 0..33, the 34 bytes SP37DataCombine
         ' sends for line modes; addr needs 2 bytes and data 32.
         Dim lineData(34) As Byte
-        Dim count As UShort
 
         lineData(0) = addr(0)
         lineData(1) = addr(1)
         For i As UShort = 0 To &H20 - 1
             lineData(2 + i) = data(i)
         Next
-        count = SP37DataCombine(cmd, lineData, result)
-        Return count
+        Return SP37DataCombine(cmd, lineData, result)
     End Function
 
     Private Function SP37DataCombine(ByVal mode As SP37CmdMode, ByVal data() As Byte, ByRef result() As Byte) As UShort
         Dim LineDataCount As UShort = 0
         Dim datacount As UShort = 0
         Dim totalCount As UShort = 0
-        Dim asciilist(64) As Byte
+        Dim crcData(64) As Byte
 
         ' Line-data modes, the ones sent through GetSP37LineData, carry 34 payload bytes (2 address
         ' + 32 data); every other mode carries one byte.
@@ -78,9 +74,9 @@ Module SP37Protocol
         '二进制数据组合完成
         '生成crc
         For m As UShort = 0 To datacount - 1
-            asciilist(m) = result(5 + m)
+            crcData(m) = result(5 + m)
         Next
-        result(totalCount - 3) = CRCORCal(asciilist, datacount)
+        result(totalCount - 3) = CRCORCal(crcData, datacount)
         '生成结尾
         result(totalCount - 2) = &HD
         result(totalCount - 1) = &HA
@@ -103,11 +99,11 @@ Module SP37Protocol
     End Function
 
     Public Function GetSP37DownOfflineConfigData(ByVal configSt As Boolean,
-                                                 ByVal hexLineConut As UInt16,
+                                                 ByVal hexLineCount As UInt16,
                                                  ByVal resetAndRun As Boolean,
                                                  ByVal lock As Boolean,
                                                  ByVal UseID As Boolean,
-                                                 ByVal IDAotoPlus As Byte,
+                                                 ByVal IDAutoPlus As Byte,
                                                  ByVal ID As UInteger,
                                                  ByVal tyreSt As Boolean,
                                                  ByVal tyrePos As Byte,
@@ -117,12 +113,12 @@ Module SP37Protocol
         resultData(0) = IIf(configSt, YesOrNo.Yes, YesOrNo.No)
         ' The line count goes high byte first, while ID and IdAddr below go low byte first;
         ' resultData needs 16 bytes.
-        resultData(1) = (hexLineConut >> 8) And &HFF
-        resultData(2) = (hexLineConut And &HFF)
+        resultData(1) = (hexLineCount >> 8) And &HFF
+        resultData(2) = (hexLineCount And &HFF)
         resultData(3) = IIf(resetAndRun, YesOrNo.Yes, YesOrNo.No)
         resultData(4) = IIf(lock, YesOrNo.Yes, YesOrNo.No)
         resultData(5) = IIf(UseID, YesOrNo.Yes, YesOrNo.No)
-        resultData(6) = IDAotoPlus
+        resultData(6) = IDAutoPlus
         resultData(7) = (ID And &HFFUI)
         resultData(8) = (ID >> 8) And &HFFUI
         resultData(9) = (ID >> 16) And &HFFUI
@@ -174,8 +170,7 @@ Module SP37Protocol
                                         ByVal mode As SP37CmdMode,
                                         ByRef data() As Byte,
                                         ByRef dataCount As UInt16) As Boolean
-        Dim totalCount As UShort
-        Dim mmmode As UInt16
+        Dim replyMode As UInt16
 
         ' 9 chars is the shortest reply that still has one payload byte: 3 header, 2 mode, 2 data,
         ' 2 tail.
@@ -188,14 +183,13 @@ Module SP37Protocol
         End If
         ' Chars 4-5 hold the mode in hex and must match the mode asked for, or the reply is
         ' rejected.
-        mmmode = DataConver.str2hexNoCal(Mid(str, 4, 2))
-        If mode <> mmmode Then '表示指令类型错误
+        replyMode = DataConver.str2hexNoCal(Mid(str, 4, 2))
+        If mode <> replyMode Then '表示指令类型错误
             Return False
         End If
         ' Each payload byte is two hex chars after "AT:" and the two mode chars, with CR LF at the
         ' end, e.g. 9 chars "AT:0201" + CR LF gives (9-3-2-2)\2 = 1 byte.
         dataCount = (str.Length - 3 - 2 - 2) \ 2 '头3byte 结尾(\r\n);
-        totalCount = str.Length - 1
         For i As UInt16 = 0 To dataCount - 1
             data(i) = DataConver.str2hexNoCal(Mid(str, 6 + 2 * i, 2))
         Next
