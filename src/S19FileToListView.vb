@@ -24,7 +24,7 @@ Module S19FileToListView
         For i As UInt16 = 0 To &HFF
             item = list.Items.Add(str)
             list.Items(i).ImageIndex = 0
-            item.SubItems.Add(Hex(&HC000 + (&H20 * i)).ToString())
+            item.SubItems.Add(Hex(S08CODEADDRMIN + (&H20 * i)))
             item.SubItems.Add(DataConver.GetAllZeroStr(&H40))
         Next
         Return True
@@ -33,15 +33,15 @@ Module S19FileToListView
     Private Function ListViewSet(ByVal list As ListView, ByVal addr As UInt32, ByVal str As String) As Boolean
         Dim lineNum As UInt16
         Dim iteminsidepos As UInt16
-        Dim lineDataLegth As UInt16
+        Dim lineDataLength As UInt16
         ' Row and offset come from the distance to 0xC000, e.g. 0xC025 gives row 1, offset 5,
         ' written from char 11.
-        lineNum = (addr - &HC000) \ &H20
-        iteminsidepos = (addr - &HC000) Mod &H20
-        lineDataLegth = str.Length \ 2
+        lineNum = (addr - S08CODEADDRMIN) \ &H20
+        iteminsidepos = (addr - S08CODEADDRMIN) Mod &H20
+        lineDataLength = str.Length \ 2
         ' A record that runs past the end of its 32-byte row is split, and the rest goes to the
         ' next row only, e.g. offset 0x1C with 16 bytes puts 4 here and 12 in the next row.
-        If ((iteminsidepos + lineDataLegth) <= &H20) Then
+        If ((iteminsidepos + lineDataLength) <= &H20) Then
             Dim sourceDataStr As String = list.Items(lineNum).SubItems(2).Text
             Mid(sourceDataStr, iteminsidepos * 2 + 1, str.Length) = str
             list.Items(lineNum).SubItems(2).Text = sourceDataStr
@@ -51,7 +51,7 @@ Module S19FileToListView
             Dim line1Str, line2Str As String
             Dim sourceLine1Str, sourceLine2Str As String
             line1len = &H20 - iteminsidepos
-            line2len = lineDataLegth - line1len
+            line2len = lineDataLength - line1len
             line1Str = Mid(str, 1, line1len * 2)
             line2Str = Mid(str, line1len * 2 + 1, line2len * 2)
             sourceLine1Str = list.Items(lineNum).SubItems(2).Text
@@ -106,7 +106,7 @@ Module S19FileToListView
                 errorSt = True
                 Exit While
             End If
-            If (s19Opera.RecordType = S19RecordType.S0_Rrecord) Then
+            If (s19Opera.RecordType = S19RecordType.S0_Record) Then
                 '第一行 开始读取头行
             ElseIf ((s19Opera.RecordType >= S19RecordType.S7_Based32BitAddress) _
                    And (s19Opera.RecordType <= S19RecordType.S9_Based16BitAddress)) Then
@@ -169,12 +169,12 @@ Module S19FileToListView
         ' Both loaders write into these fresh rows. The extension is matched in lower case, and
         ' any other extension empties the list and returns False.
         ListViewReset(list, "未下载")
-        Dim fileEtxendName As String
-        fileEtxendName = IO.Path.GetExtension(filePath)
-        fileEtxendName = LCase(fileEtxendName)
-        If StrComp(fileEtxendName, ".s19", vbBinaryCompare) = 0 Then
+        Dim fileExtName As String
+        fileExtName = IO.Path.GetExtension(filePath)
+        fileExtName = LCase(fileExtName)
+        If StrComp(fileExtName, ".s19", vbBinaryCompare) = 0 Then
             Return S19File2ListView(list, filePath)
-        ElseIf StrComp(fileEtxendName, ".bin", vbBinaryCompare) = 0 Then
+        ElseIf StrComp(fileExtName, ".bin", vbBinaryCompare) = 0 Then
             Return BinFile2ListView(list, filePath)
         End If
 

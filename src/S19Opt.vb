@@ -76,15 +76,15 @@ Public Class S19Opt
         End If
     End Function
 
-    Private Function CheckCRC(ByVal val() As Byte, ByVal dataLengh As UInt16, ByVal crcVal As Byte) As Boolean
-        Dim rightCount As Integer
-        For i As UInt16 = 0 To dataLengh - 1
-            rightCount += val(i)
+    Private Function CheckCRC(ByVal val() As Byte, ByVal dataLength As UInt16, ByVal crcVal As Byte) As Boolean
+        Dim sum As Integer
+        For i As UInt16 = 0 To dataLength - 1
+            sum += val(i)
         Next
-        rightCount = rightCount And &HFF
+        sum = sum And &HFF
         ' Low byte of the sum plus the checksum must be 0xFF, e.g. a sum low byte of 0x3C needs
         ' checksum 0xC3.
-        If (rightCount + crcVal = &HFF) Then
+        If (sum + crcVal = &HFF) Then
             Return True
         End If
         Return False

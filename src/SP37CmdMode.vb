@@ -25,7 +25,7 @@ End Enum
 ''' S19 record type, the digit after "S".
 ''' </summary>
 Public Enum S19RecordType As Byte
-    S0_Rrecord = 0
+    S0_Record = 0
     S4_Reserved = 4
     S7_Based32BitAddress = 7
     S9_Based16BitAddress = 9
