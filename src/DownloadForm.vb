@@ -52,7 +52,7 @@ Public Class DownloadForm
     End Sub
 
     Private Sub StartDownButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartDownButton.Click
-        Dim IDStr As UShort
+        Dim IDAddr As UShort
         Dim IDAddrPage As String
         Dim IDLineNum As UShort
         Dim DataAddrPage, DataLine As String
@@ -89,11 +89,11 @@ Public Class DownloadForm
         End If
 
         '' 11111000 00000
-        IDStr = (DataConver.str2hexNoCal(AddrTextBox.Text) >> 5) << 5
+        IDAddr = (DataConver.str2hexNoCal(AddrTextBox.Text) >> 5) << 5
         ' The address has its low 5 bits cleared, giving the start of its 32-byte line. For
         ' example, DE05 becomes DE00, formatted as "DE00" so StrComp can match it against column 1
         ' of the list.
-        IDAddrPage = Format(IDStr, "X4")
+        IDAddrPage = Format(IDAddr, "X4")
 
         '' 11111
         IDLineNum = ((DataConver.str2hexNoCal(AddrTextBox.Text) And &H1F) * 2) + 1      ''每行4字节，每两个字符为1字节

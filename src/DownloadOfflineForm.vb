@@ -84,7 +84,7 @@ Public Class DownloadOfflineForm
 
     End Sub
 
-    Private Sub AnalysisFlieButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalysisFileButton.Click
+    Private Sub AnalysisFileButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalysisFileButton.Click
 
         Call File2ListView(FileListView, PathTextBox.Text)
 
@@ -92,16 +92,14 @@ Public Class DownloadOfflineForm
 
     Private Sub StartDownButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartDownButton.Click
 
-        Dim Cmd As SP37CmdMode
         Dim LineData As String
         Dim AddrData As String
-        Dim TempData As Byte
+        Dim IDPlusStep As Byte
         Dim i As UInt16
         Dim Status As Boolean = False
-        ' Both buffers hold 64 bytes (indices 0 to 63), which is the payload size sent for config
-        ' and limit-count writes.
-        Dim ConfigData(1 + 64 - 1) As Byte
-        Dim LimitTimesData(1 + 64 - 1) As Byte
+        ' A config or limit-count write sends the first 32 bytes of its buffer as the line.
+        Dim ConfigData(64) As Byte
+        Dim LimitTimesData(64) As Byte
         Dim SP37Communicate As New SP37Communicate(Main.USART1)
 
         ' The file is parsed again on every start, so the list always matches the current path.
@@ -119,12 +117,10 @@ Public Class DownloadOfflineForm
         If Status = False Then GoTo SP37RawDataErr
 
         For i = 0 To FileListView.Items.Count - 1
-            Cmd = SP37CmdMode.DownloadOffline_Data
-
             AddrData = FileListView.Items(i).SubItems(AddrsubItemPos).Text
             LineData = FileListView.Items(i).SubItems(LineDatasubItemPos).Text
 
-            Status = SP37Communicate.SP37WriteLineData2Slave(Cmd, AddrData, LineData, DownloadLog)
+            Status = SP37Communicate.SP37WriteLineData2Slave(SP37CmdMode.DownloadOffline_Data, AddrData, LineData, DownloadLog)
             If Status = False Then GoTo SP37RawDataErr
 
             FileListView.Items(i).SubItems(StatussubItemPos).Text = "已传输"
@@ -136,8 +132,8 @@ Public Class DownloadOfflineForm
 
         ' The ID step stays 0 unless the ID-increment option is on. That option can only be on
         ' while the ID option is on.
-        TempData = &H0
-        If IDPlusCheckBox.GetStatus Then TempData = str2hexNoCal(IDPlusTextBox.Text)
+        IDPlusStep = &H0
+        If IDPlusCheckBox.GetStatus Then IDPlusStep = str2hexNoCal(IDPlusTextBox.Text)
         ' The real config is written only after every line has been sent, because it carries the
         ' line count taken from the list.
         Call SP37Protocol.GetSP37DownOfflineConfigData(True,
@@ -145,7 +141,7 @@ Public Class DownloadOfflineForm
                                                ResetCheckBox.GetStatus,
                                                LockCheckBox.GetStatus,
                                                IDCheckBox.GetStatus,
-                                               TempData,
+                                               IDPlusStep,
                                                str2hexNoCal(IDTextBox.Text),
                                                TirePosCheckBox.GetStatus,
                                                str2hexNoCal(TirePosition.GetTirePosStr(TirePosVal)),
@@ -208,23 +204,23 @@ SP37RawDataErr:
     Private Sub LimitTimesTextBox_TextChanged(sender As Object, e As EventArgs) Handles LimitTimesTextBox.TextChanged
         ' Non-numeric text, including an empty box after deleting every digit, fails the
         ' conversion and falls back to 1.
-        Dim Temp As UInt32 = 1
+        Dim LimitTimes As UInt32 = 1
         Try
-            Temp = LimitTimesTextBox.Text
+            LimitTimes = LimitTimesTextBox.Text
         Catch ex As Exception
             MsgBox(ex.Message)
-            Temp = 1
+            LimitTimes = 1
         End Try
 
         ' Accepted range is 1 to 600000. Anything outside it is reset to 1.
-        If Temp < 1 Or Temp > 600000 Then
+        If LimitTimes < 1 Or LimitTimes > 600000 Then
             MyMsgBox.MsgBoxInformation("烧录次数超出范围", "请确保范围[0-600000]")
-            Temp = 1
+            LimitTimes = 1
         End If
 
         ' Writing the normalised text raises TextChanged again. The second pass finds a valid
         ' value, so it stops there.
-        LimitTimesTextBox.Text = Temp.ToString
+        LimitTimesTextBox.Text = LimitTimes.ToString
 
 
     End Sub
@@ -318,7 +314,7 @@ SP37RawDataErr:
     End Sub
 
     Private Sub GetLimitTimesLeftButton_Click(sender As Object, e As EventArgs) Handles GetLimitTimesLeftButton.Click
-        Dim RxData(65 - 1) As Byte
+        Dim RxData(64) As Byte
         Dim RxDataLen As UInt16 = 0
         Dim Status As Boolean = False
         Dim SP37Communicate As New SP37Communicate(Main.USART1)
