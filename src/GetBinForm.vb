@@ -29,8 +29,8 @@ Public Class GetBinForm
     End Function
 
     Private Sub AnalysisHexButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalysisHexButton.Click
-        Dim P_Data(64) As Byte '接收数据
-        Dim AddrCnt As UShort = 0 '地址计数器
+        Dim RxData(64) As Byte '接收数据
+        Dim RxDataLen As UShort = 0 '接收数据个数
         Dim status As Boolean = False
 
         '分析之前清空列表所有数据
@@ -52,7 +52,7 @@ Public Class GetBinForm
         ' \ 511 = 49, and the last row gives 100.
         For i = 0 To HexFileListView.Items.Count - 1
             '发送获取整行数据
-            status = SP37.SP37ReadLineDataFromSlave(SP37CmdMode.GetBinLineData, HexFileListView.Items(i).SubItems(1).Text, P_Data, AddrCnt, GetBinLog)
+            status = SP37.SP37ReadLineDataFromSlave(SP37CmdMode.GetBinLineData, HexFileListView.Items(i).SubItems(1).Text, RxData, RxDataLen, GetBinLog)
             ' On failure, rows already read keep their data and later rows stay "未读取". No switch
             ' back to normal mode is sent.
             If status = False Then
@@ -60,7 +60,7 @@ Public Class GetBinForm
                 Exit Sub
             End If
             '显示16进制数据到列表
-            HexFileListView.Items(i).SubItems(2).Text = Line32BytesDataChangeToStr(P_Data)
+            HexFileListView.Items(i).SubItems(2).Text = Line32BytesDataChangeToStr(RxData)
             '进度条
             ProgressBarSet(GetBinProgressBar, (i * 100) \ (HexFileListView.Items.Count - 1))
             '状态
@@ -88,19 +88,19 @@ Public Class GetBinForm
     Private Sub FilePathButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FilePathButton.Click
         Dim FileFullName As String
         Dim index As UShort
-        Dim sw As BinaryWriter
+        Dim bw As BinaryWriter
         Dim fs As FileStream
         '2进制写
         SaveFileDialog1.Filter = "|*.bin"
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             FileFullName = SaveFileDialog1.FileName '获取文件名
-            ' FileMode.Create truncates any existing file. Writing then starts at 3*16384 = 49152
-            ' = 0xC000, so the image holds only the rows now in the list.
+            ' FileMode.Create truncates any existing file. Writing then starts at 0xC000, so the
+            ' image holds only the rows now in the list.
             fs = New FileStream(FileFullName, FileMode.Create, FileAccess.Write)
             '文件写入实例化
-            sw = New BinaryWriter(fs)
+            bw = New BinaryWriter(fs)
             '定义文件起始地址
-            fs.Position = (3 * 16384)   '从0xC000开始
+            fs.Position = S08CODEADDRMIN
 
             ' Rows are written back to back, so row n lands at file offset 0xC000 + n*32. The list
             ' must hold contiguous rows in ascending address order for file offsets to match flash
@@ -109,11 +109,11 @@ Public Class GetBinForm
                 ' The array has 33 elements, but only the first 32 are written.
                 Dim Line32Bytes(32) As Byte
                 StrChangeToLine32BytesData(HexFileListView.Items(index).SubItems(2).Text, Line32Bytes)
-                sw.Write(Line32Bytes, 0, 32)
-                sw.Flush()
+                bw.Write(Line32Bytes, 0, 32)
+                bw.Flush()
             Next index
 
-            sw.Close()
+            bw.Close()
             fs.Close()
             fs.Dispose()
 
@@ -123,8 +123,8 @@ Public Class GetBinForm
     End Sub
 
     Private Sub GetBinLineDataButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetBinLineDataButton.Click
-        Dim P_Data(64) As Byte '接收数据
-        Dim AddrCnt As UShort = 0 '地址计数器
+        Dim RxData(64) As Byte '接收数据
+        Dim RxDataLen As UShort = 0 '接收数据个数
         Dim status As Boolean = False
         Dim NewAddrStr As String = ""
 
@@ -144,13 +144,13 @@ Public Class GetBinForm
             Exit Sub
         End If
         '发送获取整行数据
-        status = SP37.SP37ReadLineDataFromSlave(SP37CmdMode.GetBinLineData, NewAddrStr, P_Data, AddrCnt, GetBinLog)
+        status = SP37.SP37ReadLineDataFromSlave(SP37CmdMode.GetBinLineData, NewAddrStr, RxData, RxDataLen, GetBinLog)
         If status = False Then
             '发送获取整行数据失败！
             Exit Sub
         End If
         '添加数据到label
-        LineData2Label(NewAddrStr, P_Data)
+        LineData2Label(NewAddrStr, RxData)
 
         '显示成功信息
         TextBoxAddLine(GetBinLog, SP37.SP37ReturnStatusStr("数据获取", True))
@@ -183,17 +183,11 @@ Public Class GetBinForm
     ''' </summary>
     Private Sub AddrAddToLabel(ByVal addr As String)
         Dim Line32BytesAddr As UInt32
-        Dim Addr1, Addr2, Addr3, Addr4 As String
-        If Not (SP37AddrCheckAndAline(addr, Line32BytesAddr)) Then
-        Else
-            Addr1 = Format(Line32BytesAddr, "X4") & "H:"
-            Addr2 = Format(Line32BytesAddr + 8, "X4") & "H:"
-            Addr3 = Format(Line32BytesAddr + 16, "X4") & "H:"
-            Addr4 = Format(Line32BytesAddr + 24, "X4") & "H:"
-            Addr1Label.Text = Addr1
-            Addr2Label.Text = Addr2
-            Addr3Label.Text = Addr3
-            Addr4Label.Text = Addr4
+        If SP37AddrCheckAndAline(addr, Line32BytesAddr) Then
+            Addr1Label.Text = Format(Line32BytesAddr, "X4") & "H:"
+            Addr2Label.Text = Format(Line32BytesAddr + 8, "X4") & "H:"
+            Addr3Label.Text = Format(Line32BytesAddr + 16, "X4") & "H:"
+            Addr4Label.Text = Format(Line32BytesAddr + 24, "X4") & "H:"
         End If
     End Sub
 
@@ -205,14 +199,14 @@ Public Class GetBinForm
         Dim Datastr As String = ""
         Dim AddrCnt As UShort = 0
         For AddrCnt = 0 To 7        '数据读取
-            Datastr = Datastr + Microsoft.VisualBasic.Format(data(AddrCnt), "X2")
+            Datastr = Datastr + Format(data(AddrCnt), "X2")
             Datastr = Datastr + ","
         Next
         AddrVal1Label.Text = Datastr
 
         Datastr = ""
         For AddrCnt = 8 To 15        '数据读取
-            Datastr = Datastr + Microsoft.VisualBasic.Format(data(AddrCnt), "X2")
+            Datastr = Datastr + Format(data(AddrCnt), "X2")
             Datastr = Datastr + ","
         Next
         AddrVal2Label.Text = Datastr
@@ -220,14 +214,14 @@ Public Class GetBinForm
 
         Datastr = ""
         For AddrCnt = 16 To 23        '数据读取
-            Datastr = Datastr + Microsoft.VisualBasic.Format(data(AddrCnt), "X2")
+            Datastr = Datastr + Format(data(AddrCnt), "X2")
             Datastr = Datastr + ","
         Next
         AddrVal3Label.Text = Datastr
 
         Datastr = ""
         For AddrCnt = 24 To 31        '数据读取
-            Datastr = Datastr + Microsoft.VisualBasic.Format(data(AddrCnt), "X2")
+            Datastr = Datastr + Format(data(AddrCnt), "X2")
             Datastr = Datastr + ","
         Next
         AddrVal4Label.Text = Datastr
